@@ -1,0 +1,42 @@
+Module ATC
+
+
+    Public Sub AllpartTreeCutter()
+        Dim Part1 ''Body
+        Dim Count = 0
+        Dim Oldname, Newname
+        For Each Part1 In CATIA.ActiveDocument.Part.Bodies
+            Oldname = Part1.name
+            Newname = CutName(Oldname)
+            ' Only changed names are counted and written back.
+            If Newname <> Oldname Then
+                Count += 1
+                Part1.name = Newname
+            End If
+        Next
+        MsgBox("共简化了" & Count & "个body命名", 0, "CatTool")
+    End Sub
+
+    Function CutName(Tobecut)
+        dim str
+        Dim length = Len(Tobecut)
+        If length > 8 And Right(Tobecut, 8) = "PartBody" Then
+            ' Drops the 8-character suffix plus the one separator before it. For example,
+            ' "X\Y.PartBody" (length 12) gives "Y".
+            str = InStrRev(Tobecut, "\", length - 9)
+            If str = 0 Then
+                CutName = Left(Tobecut, length - 9)
+            Else
+                CutName = Mid(Tobecut, str + 1, length - 9 - str)
+            End If
+        Else
+            ' Without the suffix, only the text after the last backslash is kept.
+            str = InStrRev(Tobecut, "\")
+            If str = 0 Then
+                CutName = Tobecut
+            Else
+                CutName = Right(Tobecut, length - str)
+            End If
+        End If
+    End Function
+End Module

@@ -1,0 +1,101 @@
+Public Class FrmModify
+    Dim MainPro, MainPrs 'Occurrence
+
+    Private Sub CmdReplace_Click(sender As Object, e As EventArgs) Handles CmdReplace.Click
+        '递归引用
+        Dim ObjCol(99), LoopNum(99) 'Collection
+        Dim ObjIn 'Occurrence
+        Dim n, count
+
+        Dim Vsibility 'Occurrence
+        Dim Sel 'Collection
+        Dim SelVP 'VISPROPERTIES
+
+        Dim UpName, TMPnm 'String
+
+        Sel = CATIA.activedocument.selection
+        SelVP = Sel.visproperties
+        TMPnm = ""
+        MainPro = CATIA.activedocument.product
+        MainPrs = MainPro.products
+
+        MainPro.ApplyWorkMode(2)
+
+        n = 0
+        count = 0
+
+        TMPnm = MainPro.partnumber
+        UpName = Replace(TMPnm, FindText.Text, RepText.Text)
+        MainPro.Partnumber = UpName
+        MainPro.name = UpName
+        ' The root counts only if its part number actually changed.
+        If UpName <> TMPnm Then count = count + 1
+
+        ObjCol(1) = MainPrs
+        n = 1
+        For m = 0 To 99
+            LoopNum(m) = 1
+        Next
+        Do
+            ' ObjCol(n) and LoopNum(n) form a stack holding the collection and its 1-based index
+            ' at each depth; more than 99 levels overflows it.
+            ObjIn = ObjCol(n).item(LoopNum(n))
+            Sel.add(ObjIn)
+            ' Components whose show state is 1 keep their names, but their children are still
+            ' visited.
+            SelVP.getshow(Vsibility)
+
+            If Vsibility <> 1 Then
+                TMPnm = ObjIn.partnumber
+                UpName = Replace(TMPnm, FindText.Text, RepText.Text)
+                ObjIn.Partnumber = UpName
+                On Error Resume Next
+                Dim TmpDoc
+                TmpDoc = CATIA.documents.item(ObjIn.parent.parent.referenceproduct.parent.name)
+                Dim TmpProds, m
+                TmpProds = TmpDoc.product.products.item(ObjIn.name)
+                m = 1
+                Err.Clear()
+                ' Each attempt appends the next suffix, .1, .2 and so on, until the rename raises
+                ' no error.
+                Do
+                    TmpProds.name = UpName & "." & m
+                    If Err.Number = 0 Then Exit Do
+                    m = m + 1
+                Loop
+                On Error GoTo 0
+                If TMPnm <> UpName Then count = count + 1
+            End If
+            Sel.clear()
+
+            If ObjIn.products.Count > 0 Then
+                n = n + 1
+                ObjCol(n) = ObjIn.products
+            ElseIf LoopNum(n) = ObjCol(n).Count Then
+                ' Resets this level, then backs up to the first ancestor with items left; reaching
+                ' depth 0 ends the walk.
+                Do
+                    LoopNum(n) = 1
+                    n = n - 1
+                    If n = 0 Then Exit Do
+                    LoopNum(n) = LoopNum(n) + 1
+                    If LoopNum(n) <= ObjCol(n).Count Then Exit Do
+                Loop
+                If n = 0 Then Exit Do
+            Else
+                LoopNum(n) = LoopNum(n) + 1
+            End If
+        Loop
+        If count > 0 Then MsgBox("共替换" & count & "个部件名称", MsgBoxStyle.OkOnly, "CatTool")
+        Me.Close()
+    End Sub
+
+    Private Sub FrmModify_Closed(sender As Object, e As EventArgs) Handles Me.Closed
+        MainFrm.Show()
+    End Sub
+
+    Private Sub FrmModify_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Me.Left = MainFrm.Left
+        Me.Top = MainFrm.Top
+    End Sub
+End Class
