@@ -1,0 +1,25 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class FoundationTests
+
+    <Fact>
+    Public Sub AboutNamesTheExpiryDateOfTheTrial()
+        SY = True
+        Using d As New Dialogs()
+            Main.关于ToolStripMenuItem.PerformClick()
+            Assert.Equal("当前为试用版，将于" & YXQ & "失效" & vbNewLine & "请联系作者张三 QQ：123456789 购买正式版", d.Shown.Single())
+        End Using
+        Assert.True(YXQ < Today)
+    End Sub
+
+    <Theory>
+    <InlineData("Housing\Cover.PartBody", "Cover")>
+    <InlineData("Cover.PartBody", "Cover")>
+    <InlineData("Housing\Tools\Pin", "Pin")>
+    <InlineData("Body.3", "Body.3")>
+    <InlineData("PartBody", "PartBody")>
+    Public Sub CutNameKeepsTheLastSegmentWithoutThePartBodySuffix(name As String, expected As String)
+        Assert.Equal(expected, CutName(name))
+    End Sub
+
+End Class
