@@ -1,0 +1,8 @@
+Module PartTools
+    ' Placeholder until the part tools are written.
+    Sub DeleteEmptyBody()
+    End Sub
+
+    Sub Allpart2Product()
+    End Sub
+End Module
