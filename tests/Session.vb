@@ -1,10 +1,22 @@
 ''' <summary>Attaches the program to a CATIA stand-in holding the session given as XML.</summary>
 Friend Module Session
 
-    ''' <summary>The program's main window, as its modules reach it (not shown: its Load ends a trial).</summary>
+    Private Detached As MainFrm
+
+    ''' <summary>
+    ''' The program's main window, as its modules and forms reach it. Tests begin behind the trial
+    ''' check: its Load (the check and the attach to CATIA) is taken off, so that a form that shows
+    ''' the main window again when it closes does not end the test run.
+    ''' </summary>
     Public ReadOnly Property Main As MainFrm
         Get
-            Return Global.WindowsApplication1.My.MyProject.Forms.MainFrm
+            Dim form = Global.WindowsApplication1.My.MyProject.Forms.MainFrm
+            If form IsNot Detached Then
+                Dim load = GetType(MainFrm).GetMethod("Form1_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                RemoveHandler form.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), form, load), EventHandler)
+                Detached = form
+            End If
+            Return form
         End Get
     End Property
 
