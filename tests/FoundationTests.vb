@@ -12,6 +12,22 @@ Public Class FoundationTests
         Assert.True(YXQ < Today)
     End Sub
 
+    <Fact>
+    Public Sub StartSaysTheTrialHasEndedAndExits()
+        Dim session = IO.Path.GetTempFileName()
+        IO.File.Copy("../../../../stubs/session.xml", session, True)
+        Dim start As New Diagnostics.ProcessStartInfo("mono", GetType(MainFrm).Assembly.Location) With {.UseShellExecute = False}
+        start.EnvironmentVariables("CATIA_SESSION") = session
+        Using program = Diagnostics.Process.Start(start)
+            Dim found = Diagnostics.Process.Start("xdotool", "search --sync --name CatTool")
+            Assert.True(found.WaitForExit(20000), "no CatTool window")
+            Diagnostics.Process.Start("xdotool", "key Return").WaitForExit()
+            Assert.True(program.WaitForExit(20000), "still running")
+            Assert.Equal(0, program.ExitCode)
+        End Using
+        Assert.Equal(IO.File.ReadAllText("../../../../stubs/session.xml"), IO.File.ReadAllText(session))
+    End Sub
+
     <Theory>
     <InlineData("Housing\Cover.PartBody", "Cover")>
     <InlineData("Cover.PartBody", "Cover")>
