@@ -139,7 +139,7 @@ Partial Module NetLine
 
         If dbl_Angle < 90 Then
 
-            If Left(txt.Name, 18) = "JALBERIO_GRD_Start_txt_" Then
+            If Left(txt.Name, 23) = "JALBERIO_GRD_Start_txt_" Then
 
                 txt.AnchorPosition = 3
                 txt.X = dbl_LnPt(0, 0) - 4.6 * HDcos * (1 / DrwView.Scale)
@@ -149,7 +149,7 @@ Partial Module NetLine
 
         ElseIf dbl_Angle >= 90 And dbl_Angle < 180 Then
 
-            If Left(txt.Name, 18) = "JALBERIO_GRD_Start_txt_" Then
+            If Left(txt.Name, 23) = "JALBERIO_GRD_Start_txt_" Then
 
                 txt.AnchorPosition = 3
                 txt.angle = 90
@@ -160,7 +160,7 @@ Partial Module NetLine
 
         ElseIf dbl_Angle >= 180 And dbl_Angle < 270 Then
 
-            If Left(txt.Name, 18) = "JALBERIO_GRD_Start_txt_" Then
+            If Left(txt.Name, 23) = "JALBERIO_GRD_Start_txt_" Then
 
                 txt.AnchorPosition = 3
                 txt.X = dbl_LnPt(1, 0) - 4.6 * HDcos * (1 / DrwView.Scale)
@@ -176,7 +176,7 @@ Partial Module NetLine
 
         Else
 
-            If Left(txt.Name, 18) = "JALBERIO_GRD_Start_txt_" Then
+            If Left(txt.Name, 23) = "JALBERIO_GRD_Start_txt_" Then
 
                 txt.AnchorPosition = 4
                 txt.X = dbl_LnPt(1, 0) - 2 * HDcos * (1 / DrwView.Scale)
@@ -430,7 +430,7 @@ Partial Module NetLine
             Selection.Clear()
             For i = 1 To GeomElems.count
                 GeomElem = GeomElems.Item(i)
-                If Left(GeomElem.Name, 13) = "JALBERIO_GRD_Line_" Then
+                If Left(GeomElem.Name, 18) = "JALBERIO_GRD_Line_" Then
                     Selection.Add(GeomElem)
                 End If
             Next
