@@ -19,10 +19,12 @@ Public Class FoundationTests
         Dim start As New Diagnostics.ProcessStartInfo("mono", GetType(MainFrm).Assembly.Location) With {.UseShellExecute = False}
         start.EnvironmentVariables("CATIA_SESSION") = session
         Using program = Diagnostics.Process.Start(start)
-            Dim found = Diagnostics.Process.Start("xdotool", "search --sync --name CatTool")
-            Assert.True(found.WaitForExit(20000), "no CatTool window")
-            Diagnostics.Process.Start("xdotool", "key Return").WaitForExit()
-            Assert.True(program.WaitForExit(20000), "still running")
+            ' The message waits for its answer: Return is pressed until the program has ended.
+            For i = 1 To 30
+                If program.WaitForExit(1000) Then Exit For
+                Diagnostics.Process.Start("xdotool", "key Return").WaitForExit()
+            Next
+            Assert.True(program.HasExited, "still running")
             Assert.Equal(0, program.ExitCode)
         End Using
         Assert.Equal(IO.File.ReadAllText("../../../../stubs/session.xml"), IO.File.ReadAllText(session))
