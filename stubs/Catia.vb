@@ -723,8 +723,8 @@ Namespace CatiaStub
         End Function
     End Class
 
-    ''' <summary>A table: sizes, merges and cells are child elements (column, row, merge, cell).</summary>
-    Public Class DrawingTable
+    ''' <summary>A table or a text, placed on its view at X, Y.</summary>
+    Public Class Placed
         Inherits Node
         Friend Sub New(el As XElement)
             MyBase.New(el)
@@ -747,6 +747,14 @@ Namespace CatiaStub
                 El.SetAttributeValue("y", value)
             End Set
         End Property
+    End Class
+
+    ''' <summary>A table: sizes, merges and cells are child elements (column, row, merge, cell).</summary>
+    Public Class DrawingTable
+        Inherits Placed
+        Friend Sub New(el As XElement)
+            MyBase.New(el)
+        End Sub
 
         Public Property AnchorPoint As Integer
             Get
@@ -832,7 +840,7 @@ Namespace CatiaStub
 
     ''' <summary>A text of a view, or a table cell's text.</summary>
     Public Class DrawingText
-        Inherits Node
+        Inherits Placed
         Friend Sub New(el As XElement)
             MyBase.New(el)
         End Sub
@@ -843,24 +851,6 @@ Namespace CatiaStub
             End Get
             Set(value As String)
                 El.Value = If(value, "")
-            End Set
-        End Property
-
-        Public Property X As Double
-            Get
-                Return Num("x")
-            End Get
-            Set(value As Double)
-                El.SetAttributeValue("x", value)
-            End Set
-        End Property
-
-        Public Property Y As Double
-            Get
-                Return Num("y")
-            End Get
-            Set(value As Double)
-                El.SetAttributeValue("y", value)
             End Set
         End Property
 
