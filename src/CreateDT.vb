@@ -51,6 +51,7 @@ Module CreateDT
         Excel.Range("A4").Select
         '-------------------------------------------------------------------------------示例----
         On Error Resume Next
+        PLTable = Nothing
         PLTable = lTables.GetItem("GBT_PL_Table")
         If IsNothing(PLTable) = True Then '判断是否已有明细表
             Exit Sub
