@@ -55,10 +55,10 @@ Public Class FrmModify
                 Dim TmpProds, m
                 TmpProds = TmpDoc.product.products.item(ObjIn.name)
                 m = 1
-                Err.Clear()
                 ' Each attempt appends the next suffix, .1, .2 and so on, until the rename raises
                 ' no error.
                 Do
+                    Err.Clear()
                     TmpProds.name = UpName & "." & m
                     If Err.Number = 0 Then Exit Do
                     m = m + 1
