@@ -258,10 +258,10 @@ Public Class MainFrm
         SFD1.Filter = "产品文档(*.CATProduct)|*.*"
         SFD1.FileName = Opname & ".CATProduct"
         If SFD1.ShowDialog() = DialogResult.OK Then
-            ' Only the folder is kept, up to and including the last backslash. For example,
-            ' "D:\Work\A.CATProduct" gives "D:\Work\". The typed file name itself is not passed
-            ' on, and SaveDocNames works from SavPath.
-            SavPath = Mid(SFD1.FileName, 1, InStrRev(SFD1.FileName, "\"))    '保存文件路径为对话框窗口里选择的路
+            ' Only the folder is kept, up to and including the last path separator ("\" on
+            ' Windows, "/" under Mono). For example, "D:\Work\A.CATProduct" gives "D:\Work\". The
+            ' typed file name itself is not passed on, and SaveDocNames works from SavPath.
+            SavPath = Mid(SFD1.FileName, 1, InStrRev(SFD1.FileName, IO.Path.DirectorySeparatorChar))    '保存文件路径为对话框窗口里选择的路
             Call SaveDocNames()
         End If
     End Sub
