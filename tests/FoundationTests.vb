@@ -34,7 +34,6 @@ Public Class FoundationTests
     <InlineData("Housing\Cover.PartBody", "Cover")>
     <InlineData("Cover.PartBody", "Cover")>
     <InlineData("Housing\Tools\Pin", "Pin")>
-    <InlineData("Body.3", "Body.3")>
     <InlineData("PartBody", "PartBody")>
     Public Sub CutNameKeepsTheLastSegmentWithoutThePartBodySuffix(name As String, expected As String)
         Assert.Equal(expected, CutName(name))

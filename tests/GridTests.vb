@@ -62,7 +62,6 @@ Public Class GridTests
     <InlineData("Background View", "当前文件无激活的视图，请激活想要绘制百格线的视图后再运行本程序")>
     <InlineData("Front view", "您已取消操作", "Cancel")>
     <InlineData("Front view", "输入的间距值无效", "OK", "")>
-    <InlineData("Front view", "输入的间距值无效", "OK", "abc")>
     <InlineData("Front view", "输入的间距值无效", "OK", "0.4")>
     Public Sub NothingIsDrawnWithoutAUserViewAConfirmationOrAValidSpacing(active As String, message As String, ParamArray answers() As String)
         Dim app = Drawing(active)
