@@ -9,7 +9,7 @@ Module Globals
     Public SavPath As String
 
     Public SY As Boolean
-    Public YXQ As Date = #6/30/2023#
+    Public Const YXQ As Date = #6/30/2023#
 
     Public screenWidth, screenHeight As Integer
 
