@@ -106,6 +106,11 @@ Namespace CatiaStub
             Return e
         End Function
 
+        ''' <summary>The child marked active="1", else the first.</summary>
+        Friend Function Active() As XElement
+            Return If(Elements().FirstOrDefault(Function(e) CStr(e.Attribute("active")) = "1"), Elements().First())
+        End Function
+
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return Elements().Select(Function(e) Node.Wrap(e)).ToList().GetEnumerator()
         End Function
@@ -556,7 +561,7 @@ Namespace CatiaStub
 
         Public ReadOnly Property ActiveSheet As DrawingSheet
             Get
-                Return Node.Wrap(If(Elements().FirstOrDefault(Function(s) CStr(s.Attribute("active")) = "1"), Elements().First()))
+                Return Node.Wrap(Active())
             End Get
         End Property
     End Class
@@ -595,7 +600,7 @@ Namespace CatiaStub
         ''' <summary>The view marked active, else the Main View.</summary>
         Public ReadOnly Property ActiveView As DrawingView
             Get
-                Return Node.Wrap(If(Elements().FirstOrDefault(Function(s) CStr(s.Attribute("active")) = "1"), Elements().First()))
+                Return Node.Wrap(Active())
             End Get
         End Property
     End Class
