@@ -190,14 +190,15 @@ Namespace CatiaStub
             End Get
         End Property
 
-        ''' <summary>Writes the document to the path; it then bears that file's name, as do the links to it.</summary>
+        ''' <summary>Writes the document to the path; it then bears that file's name, as do the links to it, and stays the active one.</summary>
         Public Sub SaveAs(path As String)
             Dim newName = IO.Path.GetFileName(path)
+            El.Save(path)
             For Each link In El.Document.Descendants().Attributes("document").Where(Function(a) a.Value = Name).ToList()
                 link.Value = newName
             Next
+            If CStr(El.Document.Root.Attribute("active")) = Name Then El.Document.Root.SetAttributeValue("active", newName)
             Name = newName
-            El.Save(path)
         End Sub
     End Class
 
