@@ -47,8 +47,8 @@ Public Class MSP
     End Sub
 
     Private Sub CmdPick_Click(sender As Object, e As EventArgs) Handles CmdPick.Click
-        ' The form is hidden while the user picks in CATIA, and it is shown again only after the
-        ' fields are filled.
+        ' The form is hidden while the user picks in CATIA, and it is shown again after the fields
+        ' are filled, or when the pick is cancelled.
         Me.Hide()
         Dim lStatus As Object
         Dim elst(1) As Object
@@ -56,8 +56,8 @@ Public Class MSP
         elst(1) = "Part"
 
         lStatus = lSlct.SelectElement2(elst, "Select product to be modified", False)
-        ' Redo, Undo and Cancel end the pick with nothing loaded.
-        If lStatus = "Redo" Or lStatus = "Undo" Or lStatus = "Cancel" Then Exit Sub
+        ' Redo, Undo and Cancel end the pick with nothing loaded and the form shown again.
+        If lStatus = "Redo" Or lStatus = "Undo" Or lStatus = "Cancel" Then Me.Show() : Exit Sub
         lPro = lSlct.item(1).value
 
         Dim aDoc

@@ -109,7 +109,7 @@ Public Class AssemblyTests
 
     <Fact>
     Public Sub SaveAsWritesEveryDocumentByPartNumberIntoTheChosenFolder()
-        Session.Open(Tree)
+        Dim app = Session.Open(Tree.Replace("'A100-D'", "'A100-D/1'").Replace("A100.CATProduct", "Asm.CATProduct"))
         Dim dir = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
         Dim d As Dialogs = Nothing
         Using t As New Timer With {.Interval = 50}
@@ -126,10 +126,16 @@ Public Class AssemblyTests
             Main.保存总成ToolStripMenuItem.PerformClick()
         End Using
         Using d
-            Assert.Equal({"共保存了6个文件"}, d.Shown)
+            Assert.Equal({"名为A100-D/1的文件保存失败，请检查文件名是否合法", "共保存了5个文件"}, d.Shown)
         End Using
-        Assert.Equal({"A100-B.CATProduct", "A100-C.CATPart", "A100-D.CATPart", "A100-E.CATPart", "A100-K.CATfct", "A100.CATProduct"}, IO.Directory.GetFiles(dir).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(f) f, StringComparer.Ordinal))
+        Assert.Equal({"A100-B.CATProduct", "A100-C.CATPart", "A100-E.CATPart", "A100-K.CATfct", "A100.CATProduct"}, IO.Directory.GetFiles(dir).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(f) f, StringComparer.Ordinal))
         IO.Directory.Delete(dir, True)
+        ' The saved assembly stays the active one; the part that failed keeps its name.
+        Assert.Equal("A100-D/1", Names(app, "D.CATPart"))
+        Using New Dialogs("_01")
+            Main.添加后缀名ToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Equal("A100_01 A100-D.1 A100-E_01.1 A100-B_01.1", Names(app, "A100.CATProduct"))
     End Sub
 
     <Fact>
@@ -138,7 +144,9 @@ Public Class AssemblyTests
         Dim props = app.Session.Root.Elements().Single(Function(e) CStr(e.Attribute("name")) = "E.CATPart").Descendants("property")
         Dim m = Function() Forms.MSP
         Main.添加3DToolStripMenuItem.PerformClick()
-        Using d As New Dialogs("A100-E.1", "OK", "A100-C.1", "A100-K.1", "OK")
+        Using d As New Dialogs(Nothing, "A100-E.1", "OK", "A100-C.1", "A100-K.1", "OK")
+            m().CmdPick.PerformClick()
+            Assert.True(m().Visible)
             m().CmdPick.PerformClick()
             Assert.Equal(11, props.Count(Function(p) p.Attribute("value").Value = ""))
             Assert.Equal(If(Environ("username"), ""), m().TDesigner.Text)
