@@ -12,6 +12,7 @@ Public Class FrmModify
         Dim SelVP 'VISPROPERTIES
 
         Dim UpName, TMPnm 'String
+        Dim Replaced As New List(Of String) 'Part numbers already replaced
 
         Sel = CATIA.activedocument.selection
         SelVP = Sel.visproperties
@@ -36,7 +37,8 @@ Public Class FrmModify
         For m = 0 To 99
             LoopNum(m) = 1
         Next
-        Do
+        ' An assembly without components ends the walk at once.
+        Do While ObjCol(n).Count > 0
             ' ObjCol(n) and LoopNum(n) form a stack holding the collection and its 1-based index
             ' at each depth; more than 99 levels overflows it.
             ObjIn = ObjCol(n).item(LoopNum(n))
@@ -47,7 +49,13 @@ Public Class FrmModify
 
             If Vsibility <> 1 Then
                 TMPnm = ObjIn.partnumber
-                UpName = Replace(TMPnm, FindText.Text, RepText.Text)
+                ' A part used several times shares one part number, which is replaced once.
+                If Replaced.Contains(TMPnm) Then
+                    UpName = TMPnm
+                Else
+                    UpName = Replace(TMPnm, FindText.Text, RepText.Text)
+                    Replaced.Add(UpName)
+                End If
                 ObjIn.Partnumber = UpName
                 On Error Resume Next
                 Dim TmpDoc
@@ -56,13 +64,16 @@ Public Class FrmModify
                 TmpProds = TmpDoc.product.products.item(ObjIn.name)
                 m = 1
                 ' Each attempt appends the next suffix, .1, .2 and so on, until the rename raises
-                ' no error.
-                Do
-                    Err.Clear()
-                    TmpProds.name = UpName & "." & m
-                    If Err.Number = 0 Then Exit Do
-                    m = m + 1
-                Loop
+                ' no error. A failed lookup leaves the instance as it is, and so does a rename that
+                ' fails once for each sibling, since names alone cannot make it fail that often.
+                If Err.Number = 0 Then
+                    Do
+                        Err.Clear()
+                        TmpProds.name = UpName & "." & m
+                        If Err.Number = 0 Then Exit Do
+                        m = m + 1
+                    Loop Until m > ObjCol(n).Count
+                End If
                 On Error GoTo 0
                 If TMPnm <> UpName Then count = count + 1
             End If

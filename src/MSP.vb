@@ -63,8 +63,12 @@ Public Class MSP
         Dim aDoc
         On Error Resume Next
         For Each aDoc In CATIA.Documents
-            ' Documents are matched by part number, and the first match wins.
+            ' Documents are matched by part number, and the first match wins. A document without a
+            ' product, such as a drawing, raises in the test, which Resume Next carries into the
+            ' block: it is passed over there.
+            Err.Clear()
             If aDoc.product.PartNumber = lPro.partnumber Then
+                If Err.Number Then Continue For
 
                 Dim myName
                 myName = aDoc.name

@@ -15,6 +15,7 @@ Module MultiRNM
         Dim i As Object
         Dim InputName As Object
         Dim j As Object
+        Dim Suffixed As New List(Of String) 'Part numbers that have the suffix already
         g = InputBox("输入要添加的后缀字符", "Input program name:", "_01")
         If g = "" Then
             Exit Sub
@@ -42,9 +43,9 @@ Module MultiRNM
         Next rowIndex
 
 
-        ' This loop ends only through the Exit While below, once backtracking climbs above level
-        ' 1.
-        While True
+        ' This loop ends through the Exit While below, once backtracking climbs above level 1, or
+        ' at once when the root has no components.
+        While speTreeItems(subProduct).count > 0
             docProduct = speTreeItems(subProduct).item(itemnumber(subProduct))
 
             Selection.add(docProduct)
@@ -55,7 +56,13 @@ Module MultiRNM
             If Currentflag <> 1 Then
 
                 InputName = docProduct.partnumber
-                Product1 = InputName & g
+                ' A part used several times shares one part number, which takes the suffix once.
+                If Suffixed.Contains(InputName) Then
+                    Product1 = InputName
+                Else
+                    Product1 = InputName & g
+                    Suffixed.Add(Product1)
+                End If
                 docProduct.partnumber = Product1
 
                 On Error Resume Next
@@ -67,13 +74,17 @@ Module MultiRNM
                 part2 = part1.item(docProduct.name)
                 i = 1
                 ' Instance names must be unique under one parent, so a clash raises an error and
-                ' the next number is tried, e.g. "Bolt_01.1" taken gives "Bolt_01.2".
-                While True
-                    Err.Clear()
-                    part2.name = Product1 & "." & i
-                    If Err.Number = 0 Then Exit While
-                    i = i + 1
-                End While
+                ' the next number is tried, e.g. "Bolt_01.1" taken gives "Bolt_01.2". A failed
+                ' lookup leaves the instance as it is, and so does a rename that fails once for
+                ' each sibling, since names alone cannot make it fail that often.
+                If Err.Number = 0 Then
+                    While i <= speTreeItems(subProduct).count
+                        Err.Clear()
+                        part2.name = Product1 & "." & i
+                        If Err.Number = 0 Then Exit While
+                        i = i + 1
+                    End While
+                End If
                 On Error GoTo 0
                 j = j + 1
             End If
@@ -146,7 +157,7 @@ Module MultiRNM
         Next rowIndex
 
 
-        While True
+        While speTreeItems(subProduct).count > 0
             docProduct = speTreeItems(subProduct).item(itemnumber(subProduct))
 
             Selection.add(docProduct)
@@ -169,12 +180,14 @@ Module MultiRNM
                 part1 = Product3.product.products
                 part2 = part1.item(docProduct.name)
                 i = 1
-                While True
-                    Err.Clear()
-                    part2.name = Product1 & "." & i
-                    If Err.Number = 0 Then Exit While
-                    i = i + 1
-                End While
+                If Err.Number = 0 Then
+                    While i <= speTreeItems(subProduct).count
+                        Err.Clear()
+                        part2.name = Product1 & "." & i
+                        If Err.Number = 0 Then Exit While
+                        i = i + 1
+                    End While
+                End If
                 On Error GoTo 0
                 j = j + 1
             End If

@@ -23,6 +23,7 @@ Module SaveOutName
 
         Dim Temp
         Dim DocSearh
+        Dim Assemblies As New List(Of Object) 'Saved assemblies, saved again at the end
 
 
         Product1 = CATIA.ActiveDocument.Product
@@ -37,6 +38,7 @@ Module SaveOutName
         FileName = Mid(FullFileName, InStrRev(FullFileName, "."))
         DocSearh = CATIA.documents.item(FullFileName)
         DocSearh.saveas(SavPath & Temp & FileName)
+        Assemblies.Add(DocSearh)
         SaveNum = SaveNum + 1
         NameArray1(1) = OriProd
 
@@ -65,6 +67,7 @@ StartX1:
         Else
             ' A part used twice is saved and counted twice.
             SaveNum = SaveNum + 1
+            If CATTemp.Products.count > 0 Then Assemblies.Add(DocSearh)
         End If
         On Error GoTo 0
 
@@ -90,6 +93,11 @@ Gain1:
         GoTo StartX1
         On Error GoTo 0
 QuitX:
+        ' An assembly is saved before its components take their new file names, so it is saved
+        ' again once they all have them, and its file then links to the saved copies.
+        For Each DocSearh In Assemblies
+            DocSearh.saveas(SavPath & DocSearh.name)
+        Next
 
         MsgBox("共保存了" & SaveNum & "个文件", , "CatTool")
         CATIA.DisplayFileAlerts = True

@@ -72,14 +72,26 @@ Public Class AssemblyTests
         Dim app = Session.Open(Tree2)
         Main.批量修改名称ToolStripMenuItem.PerformClick()
         Dim f = Forms.FrmModify
+        ' The replacement holds the text it replaces: E, used twice, is replaced once.
         f.FindText.Text = "A1"
-        f.RepText.Text = "Z9"
+        f.RepText.Text = "A1Z"
         Using d As New Dialogs()
             f.CmdReplace.PerformClick()
             Assert.Equal({"共替换5个部件名称"}, d.Shown)
         End Using
-        Assert.Equal("Z900 A100-D.1 Z900-E.1 Z900-B.1 Z900-E.2", Names(app, "A100.CATProduct"))
-        Assert.Equal("Z900-B Z900-C.1 Z900-K.1", Names(app, "B.CATProduct"))
+        Assert.Equal("A1Z00 A100-D.1 A1Z00-E.1 A1Z00-B.1 A1Z00-E.2", Names(app, "A100.CATProduct"))
+        Assert.Equal("A1Z00-B A1Z00-C.1 A1Z00-K.1", Names(app, "B.CATProduct"))
+
+        ' An assembly without components: only the root is renamed.
+        app = Session.Open("<session active='A.CATProduct'><ProductDocument name='A.CATProduct'><product partNumber='A100'/></ProductDocument></session>")
+        Main.批量修改名称ToolStripMenuItem.PerformClick()
+        Forms.FrmModify.FindText.Text = "A1"
+        Forms.FrmModify.RepText.Text = "Z9"
+        Using d As New Dialogs()
+            Forms.FrmModify.CmdReplace.PerformClick()
+            Assert.Equal({"共替换1个部件名称"}, d.Shown)
+        End Using
+        Assert.Equal("Z900", Names(app, "A.CATProduct"))
     End Sub
 
     <Fact>
@@ -98,12 +110,13 @@ Public Class AssemblyTests
 
     <Fact>
     Public Sub AddDressAppendsTheSuffixToRootAndShownComponents()
-        Dim app = Session.Open(Tree)
+        Dim app = Session.Open(Tree2)
         Using d As New Dialogs("_01")
             Main.添加后缀名ToolStripMenuItem.PerformClick()
-            Assert.Equal({"共完成5个部件后缀名添加,"}, d.Shown.Skip(1))
+            Assert.Equal({"共完成6个部件后缀名添加,"}, d.Shown.Skip(1))
         End Using
-        Assert.Equal("A100_01 A100-D.1 A100-E_01.1 A100-B_01.1", Names(app, "A100.CATProduct"))
+        ' E, used twice, takes the suffix once.
+        Assert.Equal("A100_01 A100-D.1 A100-E_01.1 A100-B_01.1 A100-E_01.2", Names(app, "A100.CATProduct"))
         Assert.Equal("A100-B_01 A100-C_01.1 A100-K_01.1", Names(app, "B.CATProduct"))
     End Sub
 
@@ -129,6 +142,10 @@ Public Class AssemblyTests
             Assert.Equal({"名为A100-D/1的文件保存失败，请检查文件名是否合法", "共保存了5个文件"}, d.Shown)
         End Using
         Assert.Equal({"A100-B.CATProduct", "A100-C.CATPart", "A100-E.CATPart", "A100-K.CATfct", "A100.CATProduct"}, IO.Directory.GetFiles(dir).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(f) f, StringComparer.Ordinal))
+        ' The saved assemblies link to the saved copies of their components.
+        Dim links = Function(file As String) XDocument.Load(IO.Path.Combine(dir, file)).Descendants("instance").Select(Function(i) CStr(i.Attribute("document")))
+        Assert.Equal({"D.CATPart", "A100-E.CATPart", "A100-B.CATProduct"}, links("A100.CATProduct"))
+        Assert.Equal({"A100-C.CATPart", "A100-K.CATfct"}, links("A100-B.CATProduct"))
         IO.Directory.Delete(dir, True)
         ' The saved assembly stays the active one; the part that failed keeps its name.
         Assert.Equal("A100-D/1", Names(app, "D.CATPart"))
@@ -140,7 +157,8 @@ Public Class AssemblyTests
 
     <Fact>
     Public Sub PropertiesAreCreatedOrReadThenSavedUnlessTheDocumentIsUnsaved()
-        Dim app = Session.Open(Tree)
+        ' A drawing, which has no product, comes before the parts.
+        Dim app = Session.Open(Tree.Replace("<PartDocument name='C.CATPart'>", "<DrawingDocument name='A100.CATDrawing'/><PartDocument name='C.CATPart'>"))
         Dim props = app.Session.Root.Elements().Single(Function(e) CStr(e.Attribute("name")) = "E.CATPart").Descendants("property")
         Dim m = Function() Forms.MSP
         Main.添加3DToolStripMenuItem.PerformClick()
