@@ -78,6 +78,7 @@ Module CreateDT
         i = 4
 
         On Error Resume Next
+        ListCount = 0
         Do While True
             If Excel.cells(i, 1).value <> "" Then
                 ' Under Resume Next, a cell read fails while Excel is in cell edit mode, so Err is
@@ -105,8 +106,9 @@ Module CreateDT
             X2 = CATIA.ActiveDocument.Sheets.ActiveSheet.GetPaperWidth - 10 - 180
             Y2 = 66
             On Error Resume Next
+            PLTitle = Nothing
             PLTitle = lTables.GetItem("GBT_PL_Title")
-            If IsNothing(PLTable) = True Then
+            If IsNothing(PLTitle) = True Then
                 PLTitle = lTables.Add(X2, Y2, 2, 8, 7, 5)
                 PLTitle.Name = "GBT_PL_Title"
                 PLTitle.AnchorPoint = 2

@@ -112,6 +112,14 @@ Public Class DrawingTests
         Main.CmdWrite.PerformClick()
         Assert.Equal({"F600"}, rows())
         Assert.NotNull(Named(app, "GBT_PL_Title"))
+
+        ' A header without a list keeps its one header.
+        Named(app, "GBT_PL_Table").Remove()
+        Main.编辑明细栏ToolStripMenuItem.PerformClick()
+        IO.File.AppendAllLines(sheet, {"1" & vbTab & "G700"})
+        Main.CmdWrite.PerformClick()
+        Assert.Equal({"G700"}, rows())
+        Assert.Equal(1, Background(app).Elements("table").Count(Function(t) CStr(t.Attribute("name")) = "GBT_PL_Title"))
     End Sub
 
     <Fact>
