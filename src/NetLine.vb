@@ -39,7 +39,8 @@ Partial Module NetLine
 
         CATViewProperties()
 
-        If dbl_NorVector(0) <> 0 And dbl_NorVector(1) <> 0 And dbl_NorVector(2) <> 0 Then
+        ' The view must look along an axis: two components of its normal are zero.
+        If (dbl_NorVector(0) <> 0 And dbl_NorVector(1) <> 0) Or (dbl_NorVector(1) <> 0 And dbl_NorVector(2) <> 0) Or (dbl_NorVector(0) <> 0 And dbl_NorVector(2) <> 0) Then
 
             Response = MsgBox("只有以绝对坐标的正x向，正y向，正z向投影的视图才可以绘制百格线", vbInformation, "View Orientation Error")
             Exit Sub

@@ -58,13 +58,14 @@ Public Class GridTests
     End Sub
 
     <Theory>
-    <InlineData("Main View", "当前文件无激活的视图，请激活想要绘制百格线的视图后再运行本程序")>
-    <InlineData("Background View", "当前文件无激活的视图，请激活想要绘制百格线的视图后再运行本程序")>
-    <InlineData("Front view", "您已取消操作", "Cancel")>
-    <InlineData("Front view", "输入的间距值无效", "OK", "")>
-    <InlineData("Front view", "输入的间距值无效", "OK", "0.4")>
-    Public Sub NothingIsDrawnWithoutAUserViewAConfirmationOrAValidSpacing(active As String, message As String, ParamArray answers() As String)
-        Dim app = Drawing(active)
+    <InlineData("Main View", "1 0 0 0 1 0", "当前文件无激活的视图，请激活想要绘制百格线的视图后再运行本程序")>
+    <InlineData("Background View", "1 0 0 0 1 0", "当前文件无激活的视图，请激活想要绘制百格线的视图后再运行本程序")>
+    <InlineData("Front view", "1 0 0 0 1 0", "您已取消操作", "Cancel")>
+    <InlineData("Front view", "0.6 0.8 0 0 0 1", "只有以绝对坐标的正x向，正y向，正z向投影的视图才可以绘制百格线", "OK", "100")>
+    <InlineData("Front view", "1 0 0 0 1 0", "输入的间距值无效", "OK", "")>
+    <InlineData("Front view", "1 0 0 0 1 0", "输入的间距值无效", "OK", "0.4")>
+    Public Sub NothingIsDrawnWithoutAUserViewAConfirmationAnAxisViewOrAValidSpacing(active As String, plane As String, message As String, ParamArray answers() As String)
+        Dim app = Drawing(active, plane:=plane)
         Using d As New Dialogs(answers)
             Main.百格线工具ToolStripMenuItem.PerformClick()
             Assert.Equal(message, d.Shown.Last())
