@@ -316,7 +316,7 @@ Public Class MainFrm
             Exit Sub
         End If
         On Error GoTo 0
-        AddDress()
+        AddSuffix()
     End Sub
     Private Sub 导出BOMToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 导出BOMToolStripMenuItem.Click
         On Error Resume Next

@@ -109,7 +109,7 @@ Public Class AssemblyTests
     End Sub
 
     <Fact>
-    Public Sub AddDressAppendsTheSuffixToRootAndShownComponents()
+    Public Sub AddSuffixAppendsTheSuffixToRootAndShownComponents()
         Dim app = Session.Open(Tree2)
         Using d As New Dialogs("_01")
             Main.添加后缀名ToolStripMenuItem.PerformClick()
