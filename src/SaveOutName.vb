@@ -15,14 +15,14 @@ Module SaveOutName
         Dim NumsIndex1
         Dim OriProd
         Dim CATTemp
-        Dim FileName
+        Dim FileExt
 
         Dim FullFileName
 
         Dim SaveNum
 
-        Dim Temp
-        Dim DocSearh
+        Dim PartNum
+        Dim Doc
         Dim Assemblies As New List(Of Object) 'Saved assemblies, saved again at the end
 
 
@@ -32,13 +32,13 @@ Module SaveOutName
         CATIA.DisplayFileAlerts = False
         NumsIndex1 = 0
         SaveNum = 0
-        Temp = Product1.partnumber
+        PartNum = Product1.partnumber
         FullFileName = Product1.referenceproduct.parent.name
         ' Keeps the dot, so "Bracket.CATPart" gives ".CATPart".
-        FileName = Mid(FullFileName, InStrRev(FullFileName, "."))
-        DocSearh = CATIA.documents.item(FullFileName)
-        DocSearh.saveas(SavPath & Temp & FileName)
-        Assemblies.Add(DocSearh)
+        FileExt = Mid(FullFileName, InStrRev(FullFileName, "."))
+        Doc = CATIA.documents.item(FullFileName)
+        Doc.saveas(SavPath & PartNum & FileExt)
+        Assemblies.Add(Doc)
         SaveNum = SaveNum + 1
         NameArray1(1) = OriProd
 
@@ -56,18 +56,18 @@ StartX1:
             GoTo QuitX
         End If
 
-        Temp = CATTemp.partnumber
+        PartNum = CATTemp.partnumber
         FullFileName = CATTemp.referenceproduct.parent.name
-        FileName = Mid(FullFileName, InStrRev(FullFileName, "."))
-        DocSearh = CATIA.documents.item(FullFileName)
+        FileExt = Mid(FullFileName, InStrRev(FullFileName, "."))
+        Doc = CATIA.documents.item(FullFileName)
         On Error Resume Next
-        DocSearh.saveas(SavPath & Temp & FileName)
+        Doc.saveas(SavPath & PartNum & FileExt)
         If Err.Number Then
-            MsgBox("名为" & Temp & "的文件保存失败，请检查文件名是否合法", , "CatTool")
+            MsgBox("名为" & PartNum & "的文件保存失败，请检查文件名是否合法", , "CatTool")
         Else
             ' A part used twice is saved and counted twice.
             SaveNum = SaveNum + 1
-            If CATTemp.Products.count > 0 Then Assemblies.Add(DocSearh)
+            If CATTemp.Products.count > 0 Then Assemblies.Add(Doc)
         End If
         On Error GoTo 0
 
@@ -95,8 +95,8 @@ Gain1:
 QuitX:
         ' An assembly is saved before its components take their new file names, so it is saved
         ' again once they all have them, and its file then links to the saved copies.
-        For Each DocSearh In Assemblies
-            DocSearh.saveas(SavPath & DocSearh.name)
+        For Each Doc In Assemblies
+            Doc.saveas(SavPath & Doc.name)
         Next
 
         MsgBox("共保存了" & SaveNum & "个文件", , "CatTool")
@@ -104,11 +104,11 @@ QuitX:
 
 
     End Sub
-    Private Function CheckChinese(Strl) As Boolean
+    Private Function CheckChinese(Text) As Boolean
         Dim I
         Dim Flag As Object = 0
-        For I = 1 To Len(Strl)
-            If Asc(Mid(CStr(Strl), CInt(I), 1)) < 0 Then
+        For I = 1 To Len(Text)
+            If Asc(Mid(Text, I, 1)) < 0 Then
                 Flag = Flag + 1
             End If
         Next
