@@ -1,6 +1,6 @@
 Partial Module NetLine
 
-    Private Doc, DrwDocument, DrwRoot, DrwSheets, DrwSheet, Selection, DrwViews, DrwView, DrwTexts, DrwFactory2D, GeomElems, GeomElem, _
+    Private DrwDocument, DrwRoot, DrwSheets, DrwSheet, Selection, DrwViews, DrwView, DrwTexts, DrwFactory2D, GeomElems, GeomElem, _
             int_grdsize, dbl_ViewAngle, pi, Message, Style, Title, lDefault, Response
     Private dbl_AxisInfo(5), dbl_HorVector(2), dbl_VerVector(2), dbl_NorVector(2) _
             , var_XY(3), dbl_PT1_GLBCoord(2), dbl_PT2_GLBCoord(2), dbl_PT3_GLBCoord(2), dbl_PT4_GLBCoord(2)
@@ -8,10 +8,8 @@ Partial Module NetLine
 
     Public Sub CreateNetLines()
 
-        ' 4*atan(1) is pi; ToRad and ToDeg read this module value, so it must be set before either
-        ' runs.
-        pi = 4 * Math.Atan(1)
-        Doc = CATIA.ActiveDocument
+        ' ToRad and ToDeg read this module value, so it must be set before either runs.
+        pi = Math.PI
         ' Fills DrwView and the other drawing handles read below, so it must come first.
         CATInit()
 
@@ -99,14 +97,14 @@ Partial Module NetLine
         ' Rotates the frame extents in var_XY (indices 0,1 are x, 2,3 are y) about the view origin
         ' by the view angle and divides by the scale to get model-size lengths; at scale 0.5 a 10
         ' mm frame span becomes 20.
-        Dim dbl_x1 = ((var_XY(0) - DrwView.xAxisData) * Math.Cos(CDbl(dbl_ViewAngle)) _
-                + (var_XY(2) - DrwView.yAxisData) * Math.Sin(CDbl(dbl_ViewAngle))) * (1 / DrwView.Scale), _
-                dbl_y1 = ((var_XY(2) - DrwView.yAxisData) * Math.Cos(CDbl(dbl_ViewAngle)) _
-                - (var_XY(0) - DrwView.xAxisData) * Math.Sin(CDbl(dbl_ViewAngle))) * (1 / DrwView.Scale), _
-                dbl_x2 = ((var_XY(1) - DrwView.xAxisData) * Math.Cos(CDbl(dbl_ViewAngle)) _
-                + (var_XY(3) - DrwView.yAxisData) * Math.Sin(CDbl(dbl_ViewAngle))) * (1 / DrwView.Scale), _
-                dbl_y2 = ((var_XY(3) - DrwView.yAxisData) * Math.Cos(CDbl(dbl_ViewAngle)) _
-                - (var_XY(1) - DrwView.xAxisData) * Math.Sin(CDbl(dbl_ViewAngle))) * (1 / DrwView.Scale)
+        Dim dbl_x1 = ((var_XY(0) - DrwView.xAxisData) * Math.Cos(dbl_ViewAngle) _
+                + (var_XY(2) - DrwView.yAxisData) * Math.Sin(dbl_ViewAngle)) * (1 / DrwView.Scale), _
+                dbl_y1 = ((var_XY(2) - DrwView.yAxisData) * Math.Cos(dbl_ViewAngle) _
+                - (var_XY(0) - DrwView.xAxisData) * Math.Sin(dbl_ViewAngle)) * (1 / DrwView.Scale), _
+                dbl_x2 = ((var_XY(1) - DrwView.xAxisData) * Math.Cos(dbl_ViewAngle) _
+                + (var_XY(3) - DrwView.yAxisData) * Math.Sin(dbl_ViewAngle)) * (1 / DrwView.Scale), _
+                dbl_y2 = ((var_XY(3) - DrwView.yAxisData) * Math.Cos(dbl_ViewAngle) _
+                - (var_XY(1) - DrwView.xAxisData) * Math.Sin(dbl_ViewAngle)) * (1 / DrwView.Scale)
 
         dbl_Pt1(0) = dbl_x1
         dbl_Pt1(1) = dbl_y1
@@ -203,7 +201,7 @@ Partial Module NetLine
 
     Public Sub CATLineEndCoord(ByVal str_Lbl, ByVal cnt, ByRef dbl_LnPt, ByRef HDcos, ByRef VDcos)
 
-        Dim arr_Pt1(1, 1), arr_Pt2(1, 1), Eudlod1, Eudlod2, x, y
+        Dim arr_Pt1(1, 1), arr_Pt2(1, 1), dbl_Len1, dbl_Len2, x, y
 
         Select Case str_Lbl
             Case "X"
@@ -244,10 +242,10 @@ Partial Module NetLine
         End Select
 
         ' Two candidate segments come from corners 1-2 and 3-4; the longer one is kept.
-        Eudlod1 = ((arr_Pt1(1, 0) - arr_Pt1(0, 0)) ^ 2 + (arr_Pt1(1, 1) - arr_Pt1(0, 1)) ^ 2) ^ 0.5
-        Eudlod2 = ((arr_Pt2(1, 0) - arr_Pt2(0, 0)) ^ 2 + (arr_Pt2(1, 1) - arr_Pt2(0, 1)) ^ 2) ^ 0.5
+        dbl_Len1 = ((arr_Pt1(1, 0) - arr_Pt1(0, 0)) ^ 2 + (arr_Pt1(1, 1) - arr_Pt1(0, 1)) ^ 2) ^ 0.5
+        dbl_Len2 = ((arr_Pt2(1, 0) - arr_Pt2(0, 0)) ^ 2 + (arr_Pt2(1, 1) - arr_Pt2(0, 1)) ^ 2) ^ 0.5
 
-        If Eudlod1 >= Eudlod2 Then
+        If dbl_Len1 >= dbl_Len2 Then
 
             For x = 0 To 1
                 For y = 0 To 1
@@ -339,7 +337,7 @@ Partial Module NetLine
         Else
 
             Dim Temp
-            Temp = Math.Atan(-X / Math.Sqrt(-X * X + 1)) + 2 * Math.Atan(1)
+            Temp = Math.Atan(-X / Math.Sqrt(-X * X + 1)) + Math.PI / 2
             Invcos = ToDeg(Temp)
 
         End If
