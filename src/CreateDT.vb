@@ -16,8 +16,8 @@ Module CreateDT
         lTables = CATIA.activedocument.sheets.activesheet.views.item(2).tables
 
         On Error Resume Next
-        Dim lClpTl = lTables.GetItem("GBT_Table_Thick_3")
-        If IsNothing(lClpTl) = True Then
+        Dim lTitleTable = lTables.GetItem("GBT_Table_Thick_3")
+        If IsNothing(lTitleTable) = True Then
             MsgBox("请先创建标题栏！", , "CatTool")
             Exit Sub
         End If

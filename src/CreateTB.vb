@@ -27,8 +27,8 @@ Partial Module CreateTB
         OrgX = lW - 10 - 180
         OrgY = 10
 
-        ' This matches the x of GBT_Table_Thick_3 (lW - 10 - 96, and 180 - 96 = 84), which is why
-        ' its X is compared with X1 below.
+        ' GBT_Table_Thick_3 is placed here (180 - 96 = 84 in from OrgX), which is why its X is
+        ' compared with X1 below.
         X1 = OrgX + 84
         Y1 = OrgY
 
@@ -52,17 +52,17 @@ Partial Module CreateTB
             ' is rebuilt at the new position with the current text kept.
             If lTable.X <> X1 Then
                 Dim lTitle As Object
-                Dim lTables2 As Object 'save PL information
+                Dim lPLTable As Object 'save PL information
                 lTitle = lTables.getitem("GBT_PL_Title")
-                lTables2 = lTables.getitem("GBT_PL_Table")
+                lPLTable = lTables.getitem("GBT_PL_Table")
                 ' These names must not start with GBT_, or the search in DelAll would delete these
                 ' tables as well. The real names are restored after the rebuild.
                 lTitle.name = "Thahaha"
-                lTables2.name = "Theiheihei"
+                lPLTable.name = "Theiheihei"
                 lTitle.x = OrgX
                 lTitle.y = OrgY + 56
-                lTables2.x = OrgX
-                lTables2.y = OrgY + 56 + 14 'Move away....then add new one
+                lPLTable.x = OrgX
+                lPLTable.y = OrgY + 56 + 14 'Move away....then add new one
 
                 ' This must run before DelAll, because the texts are deleted along with the
                 ' tables. InitialStr is not called on this path, so edited text survives.
@@ -77,7 +77,7 @@ Partial Module CreateTB
                 GiveTextValue()
 
                 lTitle.name = "GBT_PL_Title"
-                lTables2.name = "GBT_PL_Table"
+                lPLTable.name = "GBT_PL_Table"
 
                 CATIA.ActiveDocument.Sheets.ActiveSheet.Update() 'Refresh the image
             Else
@@ -99,7 +99,7 @@ Partial Module CreateTB
         Dim lT As Object
 
         'Table1
-        lT = lTables.Add(lW - 10 - 180, 17, 1, 6, 7, 12)
+        lT = lTables.Add(OrgX, 17, 1, 6, 7, 12)
         lT.Name = "GBT_Table_Thin_1"
         lT.AnchorPoint = 2
         lT.SetColumnSize(3, 18)
@@ -107,7 +107,7 @@ Partial Module CreateTB
         lSlct.Add(lT)
 
         'Table2
-        lT = lTables.Add(lW - 10 - 180, 52, 1, 6, 7, 10)
+        lT = lTables.Add(OrgX, 52, 1, 6, 7, 10)
         lT.Name = "GBT_Table_Thin_2"
         lT.AnchorPoint = 2
         lT.SetColumnSize(3, 17)
@@ -117,7 +117,7 @@ Partial Module CreateTB
         lSlct.Add(lT)
 
         'Table3
-        lT = lTables.Add(lW - 10 - 96, 19.4, 1, 4, 9.3, 6.5)
+        lT = lTables.Add(X1, 19.4, 1, 4, 9.3, 6.5)
         lT.Name = "GBT_Table_Thin_3"
         lT.AnchorPoint = 2
         lSlct.Add(lT)
@@ -134,7 +134,7 @@ Partial Module CreateTB
         lSlct.Add(lT)
 
         'Table5
-        lT = lTables.Add(lW - 10 - 180, 10, 2, 6, 7, 12)
+        lT = lTables.Add(OrgX, 10, 2, 6, 7, 12)
         lT.Name = "GBT_Table_Thick_1"
         lT.AnchorPoint = 2
         lT.SetColumnSize(3, 18)
@@ -143,7 +143,7 @@ Partial Module CreateTB
         lSlct.Add(lT)
 
         'Table6
-        lT = lTables.Add(lW - 10 - 180, 38, 2, 6, 7, 10)
+        lT = lTables.Add(OrgX, 38, 2, 6, 7, 10)
         lT.Name = "GBT_Table_Thick_2"
         lT.AnchorPoint = 2
         lT.SetColumnSize(3, 17)
@@ -154,7 +154,7 @@ Partial Module CreateTB
         lSlct.Add(lT)
 
         'Table7
-        lT = lTables.Add(lW - 10 - 96, 10, 5, 4, 7, 10)
+        lT = lTables.Add(X1, 10, 5, 4, 7, 10)
         lT.Name = "GBT_Table_Thick_3"
         lT.AnchorPoint = 2
         lT.SetColumnSize(1, 26)
