@@ -17,9 +17,9 @@ Public Class FrmCreateChildren
                 ' Numbering continues after the parent's current child count. With part number
                 ' A100, separator "-", 3 existing children and Index 1, the name is "A100-04".
                 ' "00" pads only to two digits, so 105 gives "A100-105".
-                Dim NewPart = FAsm.partnumber & ComboBox1.Text & Format(NewPrLb + Index, "00")
-                Dim Mycomponent = lPrds.addnewcomponent("Product", NewPart) 'CATIAInstance
-                Mycomponent.name = NewPart
+                Dim NewItem = FAsm.partnumber & ComboBox1.Text & Format(NewPrLb + Index, "00")
+                Dim Mycomponent = lPrds.addnewcomponent("Product", NewItem) 'CATIAInstance
+                Mycomponent.name = NewItem
             Next
             Me.Close()
             MainFrm.Show()
@@ -27,7 +27,7 @@ Public Class FrmCreateChildren
         End If
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         If IsNothing(FAsm) Then
             MsgBox("请先选择父级总成", , "CatTool")
         Else

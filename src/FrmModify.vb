@@ -7,7 +7,7 @@ Public Class FrmModify
         Dim ObjIn 'Occurrence
         Dim n, count
 
-        Dim Vsibility 'Occurrence
+        Dim Visibility 'Occurrence
         Dim Sel 'Collection
         Dim SelVP 'VISPROPERTIES
 
@@ -45,9 +45,9 @@ Public Class FrmModify
             Sel.add(ObjIn)
             ' Components whose show state is 1 keep their names, but their children are still
             ' visited.
-            SelVP.getshow(Vsibility)
+            SelVP.getshow(Visibility)
 
-            If Vsibility <> 1 Then
+            If Visibility <> 1 Then
                 TMPnm = ObjIn.partnumber
                 ' A part used several times shares one part number, which is replaced once.
                 If Replaced.Contains(TMPnm) Then
@@ -60,8 +60,8 @@ Public Class FrmModify
                 On Error Resume Next
                 Dim TmpDoc
                 TmpDoc = CATIA.documents.item(ObjIn.parent.parent.referenceproduct.parent.name)
-                Dim TmpProds, m
-                TmpProds = TmpDoc.product.products.item(ObjIn.name)
+                Dim TmpProd, m
+                TmpProd = TmpDoc.product.products.item(ObjIn.name)
                 m = 1
                 ' Each attempt appends the next suffix, .1, .2 and so on, until the rename raises
                 ' no error. A failed lookup leaves the instance as it is, and so does a rename that
@@ -69,7 +69,7 @@ Public Class FrmModify
                 If Err.Number = 0 Then
                     Do
                         Err.Clear()
-                        TmpProds.name = UpName & "." & m
+                        TmpProd.name = UpName & "." & m
                         If Err.Number = 0 Then Exit Do
                         m = m + 1
                     Loop Until m > ObjCol(n).Count

@@ -70,8 +70,6 @@ Public Class MSP
             If aDoc.product.PartNumber = lPro.partnumber Then
                 If Err.Number Then Continue For
 
-                Dim myName
-                myName = aDoc.name
                 ' A document whose name ends in "CATfct" is reported as unsaved, and the dialog
                 ' closes without reading any properties.
                 If Mid(aDoc.name, Len(aDoc.name) - 6 + 1) = "CATfct" Then
